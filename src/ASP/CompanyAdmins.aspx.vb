@@ -11,6 +11,7 @@ Namespace ASP
 <System.Runtime.CompilerServices.CompilerGlobalScope>
 Public Class adminpanel_companyadmins_aspx
     Inherits CompanyAdmins
+    Implements System.Web.SessionState.IRequiresSessionState
 
     ''' <summary>
     ''' These three fields are shared by every instance of the page. They are filled once, by the
