@@ -120,8 +120,10 @@ Partial Class CompanyAdmins
             End If
             transaction.Commit()
         Catch ex As Exception
-            ' Any exception undoes the whole change.
+            ' Any exception undoes the whole change and is shown; Exit Sub skips the redirect.
             transaction.Rollback()
+            lblError.Text = "Could not save the company admin: " & ex.Message
+            Exit Sub
         Finally
             connectionTimeTrax.Close()
         End Try
@@ -143,7 +145,10 @@ Partial Class CompanyAdmins
             transaction.Commit()
         Catch ex As Exception
             transaction.Rollback()
-            ' On a failed delete this skips the redirect and stays on the current page.
+            ' On a failed delete the error is shown, the grid's own delete is cancelled, and Exit Sub
+            ' skips the redirect, so the current page stays.
+            lblError.Text = "Could not delete the company admin: " & ex.Message
+            e.Cancel = True
             Exit Sub
         Finally
             connectionTimeTrax.Close()

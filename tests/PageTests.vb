@@ -38,6 +38,8 @@ Public Class PageTests
         Dim password As String = CStr(SiteClient.Scalar("SELECT Password FROM tblUser WHERE UserID = ? AND CompanyID = 1 AND RoleID = 2 AND IsReviewer = 1", nextID))
         Assert.NotEmpty(password)
         Assert.NotEqual("secret", password)
+        browser.Post("ddlCompany", "1", "txtAdminUserName", New String("x"c, 101), "txtPassword", "secret", "txtConfirmPassword", "secret", "ddlRole", "2", "btnInsert", "Insert")
+        Assert.Contains("Could not save the company admin: ", browser.Html)
     End Sub
 
     <Fact>
