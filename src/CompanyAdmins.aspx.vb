@@ -46,7 +46,7 @@ Partial Class CompanyAdmins
     Private Sub DisplaytblCompanyAdmin(Optional sysID As Int64 = 0)
         Dim dtblUser As DataTable
         Dim boRole As New BO_Role
-        Dim dtblRole As New DataTable
+        Dim dtblRole As DataTable
         ddlCompany.DataBind()
 
         userID = Convert.ToInt64(Request.QueryString("ID"))
@@ -59,7 +59,7 @@ Partial Class CompanyAdmins
         ' Roles belong to a company, so the role list is rebuilt for the selected company before
         ' the stored RoleID is selected.
         ddlRole.Items.Clear()
-        ddlRole.Items.Add(New ListItem("Select", CStr(0)))
+        ddlRole.Items.Add(New ListItem("Select", "0"))
         dtblRole = boRole.ST_tblRole.GetDatabyCompany(CInt(ddlCompany.SelectedValue))
         ddlRole.DataSource = dtblRole
         ddlRole.DataTextField = "RoleTitle"
@@ -81,8 +81,8 @@ Partial Class CompanyAdmins
         connectionTimeTrax.Open()
         Dim transaction As OdbcTransaction = connectionTimeTrax.BeginTransaction()
         boUser.Transaction = transaction
-        Dim newPassword As String = CStr(clsSmartCrypto.EncryptPassword(txtPassword.Text))
-        Dim empCode As String = hidEmpCode.Value.ToString.Trim
+        Dim newPassword As String = clsSmartCrypto.EncryptPassword(txtPassword.Text)
+        Dim empCode As String = hidEmpCode.Value.Trim
         Try
             If btnInsert.Text = "Insert" Then 'in insert mode
 
@@ -100,7 +100,7 @@ Partial Class CompanyAdmins
 
                     ' The new UserID is read on the same connection and transaction as the insert.
                     maxNo = CInt(clsSmartUtility.GetMaxNumber(boUser.Connection, boUser.Transaction, "tblUser", "UserID", Nothing, 0, 0))
-                    boUser.tblUser.InsertRow((maxNo), (txtAdminUserName.Text), newPassword, (True), (False), (Convert.ToInt32(ddlCompany.SelectedValue)), (False), chkIsReviewer.Checked, "", (Convert.ToInt32(ddlRole.SelectedValue)))
+                    boUser.tblUser.InsertRow(maxNo, txtAdminUserName.Text, newPassword, True, False, Convert.ToInt32(ddlCompany.SelectedValue), False, chkIsReviewer.Checked, "", Convert.ToInt32(ddlRole.SelectedValue))
                 End If
 
             Else 'in update mode 
@@ -161,9 +161,9 @@ Partial Class CompanyAdmins
     ''' </summary>
     Protected Sub ddlCompany_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ddlCompany.SelectedIndexChanged
         Dim boRole As New BO_Role
-        Dim dtblRole As New DataTable
+        Dim dtblRole As DataTable
         ddlRole.Items.Clear()
-        ddlRole.Items.Add(New ListItem("Select", CStr(0)))
+        ddlRole.Items.Add(New ListItem("Select", "0"))
         dtblRole = boRole.ST_tblRole.GetDatabyCompany(CInt(ddlCompany.SelectedValue))
         ddlRole.DataSource = dtblRole
         ddlRole.DataTextField = "RoleTitle"
