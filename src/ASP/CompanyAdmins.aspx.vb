@@ -424,7 +424,6 @@ Public Class adminpanel_companyadmins_aspx
     ''' </summary>
     Public Sub __DataBinding__control12(ByVal sender As Object, ByVal e As EventArgs)
         Dim target As TextBox = CType(sender, TextBox)
-        Dim container As IDataItemContainer = CType(target.BindingContainer, IDataItemContainer)
         If Me.Page.GetDataItem() IsNot Nothing Then
             target.Text = Convert.ToString(Me.Eval("UserID"), CultureInfo.CurrentCulture)
         End If
@@ -465,7 +464,6 @@ Public Class adminpanel_companyadmins_aspx
 
     Public Sub __DataBinding__control14(ByVal sender As Object, ByVal e As EventArgs)
         Dim target As Label = CType(sender, Label)
-        Dim container As IDataItemContainer = CType(target.BindingContainer, IDataItemContainer)
         If Me.Page.GetDataItem() IsNot Nothing Then
             target.Text = Convert.ToString(Me.Eval("UserID"), CultureInfo.CurrentCulture)
         End If
@@ -517,7 +515,6 @@ Public Class adminpanel_companyadmins_aspx
 
     Public Sub __DataBinding__control17(ByVal sender As Object, ByVal e As EventArgs)
         Dim target As Label = CType(sender, Label)
-        Dim container As IDataItemContainer = CType(target.BindingContainer, IDataItemContainer)
         If Me.Page.GetDataItem() IsNot Nothing Then
             target.Text = Convert.ToString(Me.Eval("UserName"), CultureInfo.CurrentCulture)
         End If
