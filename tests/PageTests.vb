@@ -1,7 +1,7 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' The page's jobs, run over HTTP against the started site as a browser runs them.
+''' What the page does, run over HTTP against the started site as a browser runs it.
 ''' </summary>
 Public Class PageTests
     Private Shared Function Selected(ByVal html As String, ByVal list As String) As String

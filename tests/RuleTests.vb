@@ -1,5 +1,5 @@
 ''' <summary>
-''' The rules that the add and edit jobs rest on, read straight from the data classes.
+''' The rules that adding and editing rest on, read straight from the data classes.
 ''' </summary>
 Public Class RuleTests
     <Fact>
